@@ -12,6 +12,7 @@ Namespace ASP
 ''' </summary>
 Public Class ns_nsmedrefundreq_aspx
     Inherits NS_NSMedRefundReq
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' Shared across all instances, so the string resource and dependency list are read once per
@@ -155,23 +156,23 @@ Public Class ns_nsmedrefundreq_aspx
         parameterContainer.Controls(6).RenderControl(__w)
         parameterContainer.Controls(7).RenderControl(__w)
         ' Resource chunks are (offset, length) pairs into one shared resource. The ranges used in
-        ' this class sit back to back: 0+1581=1581, 1581+8235=9816, 9816+7739=17555, and on up to
-        ' 54247+587. Changing one length means checking every offset after it.
-        Me.WriteUTF8ResourceString(__w, 0, 1581, True)
+        ' this class sit back to back: 0+375=375, 375+2676=3051, 3051+633=3684, and on up to
+        ' 12338+329. Changing one length means checking every offset after it.
+        Me.WriteUTF8ResourceString(__w, 0, 375, True)
         ' Written with InvariantCulture, so the page always gets dd/MM/yyyy, e.g.
         ' "07/04/2025"-style day-first text, whatever the server culture.
         __w.Write(DateTime.Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture))
-        Me.WriteUTF8ResourceString(__w, 1581, 8235, True)
+        Me.WriteUTF8ResourceString(__w, 375, 2676, True)
         ' The value is escaped for a quoted script string, so quotes, backslashes and line breaks
         ' in it cannot end the string early. A missing IpNo writes nothing here.
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("IpNo")))
-        Me.WriteUTF8ResourceString(__w, 9816, 7739, True)
+        Me.WriteUTF8ResourceString(__w, 3051, 633, True)
         ' ADecimal is written with no encoding, so its text goes into the page exactly as its
         ' string form reads.
         __w.Write(ADecimal)
-        Me.WriteUTF8ResourceString(__w, 17555, 3438, True)
+        Me.WriteUTF8ResourceString(__w, 3684, 223, True)
         __w.Write(ADecimal)
-        Me.WriteUTF8ResourceString(__w, 20993, 9178, True)
+        Me.WriteUTF8ResourceString(__w, 3907, 77, True)
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("Pt_NO")))
         ' This text closes the single-quoted script string, adds "&DoCode=" as a double-quoted
         ' literal, and opens a new single-quoted string. The chunk before it must therefore leave
@@ -183,13 +184,13 @@ Public Class ns_nsmedrefundreq_aspx
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("IpNo")))
         ' Same three values in the same quoting pattern a second time. The chunk before and the
         ' chunk after must again open and close the single-quoted string around them.
-        Me.WriteUTF8ResourceString(__w, 30171, 460, True)
+        Me.WriteUTF8ResourceString(__w, 3984, 74, True)
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("Pt_NO")))
         __w.Write("' + ""&DoCode="" + '")
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("DoCode")))
         __w.Write("' + ""&ipno="" + '")
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("IpNo")))
-        Me.WriteUTF8ResourceString(__w, 30631, 16126, True)
+        Me.WriteUTF8ResourceString(__w, 4058, 5117, True)
     End Sub
 
     <DebuggerNonUserCode()>
@@ -587,7 +588,7 @@ Public Class ns_nsmedrefundreq_aspx
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control11(ByVal __ctrl As Control)
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(46757, 1879, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(9175, 999, True))
     End Sub
 
     <DebuggerNonUserCode()>
@@ -1327,11 +1328,11 @@ Public Class ns_nsmedrefundreq_aspx
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <h1 class=""MedDivHead"" style=""margin: 0px"">Select Items </h1>" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControldivitemlist())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(48636, 1517, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10174, 526, True))
         parser.AddParsedSubObject(Me.__BuildControlhdncount())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlDataTableClick())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(50153, 324, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10700, 80, True))
         Return ctrl
     End Function
 
@@ -1379,7 +1380,7 @@ Public Class ns_nsmedrefundreq_aspx
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control10(ByVal __ctrl As Control)
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(50477, 430, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10780, 45, True))
         parser.AddParsedSubObject(Me.__BuildControlhdnIpNo())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnPtNo())
@@ -1389,19 +1390,19 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlhdnBtnvalues())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnAvailable())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(50907, 481, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10825, 298, True))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_pId())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Patient Name" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_PatientName())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "                                <td>Doctor" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldiv_Doctor())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(51388, 265, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11123, 228, True))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_IpNo())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Admission Date" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_AdmitDate())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & "                                <td>Nursing Station" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_NursingStation())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(51653, 272, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11351, 225, True))
         parser.AddParsedSubObject(Me.__BuildControldiv_RoomType())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & "                                <td>Room" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControlDiv_Room())
@@ -1419,7 +1420,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlhdnActionState())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnSchMedRef())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(51925, 428, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11576, 280, True))
         parser.AddParsedSubObject(Me.__BuildControltxt_Date())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Request to Pharmacy" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControltxtPharm())
@@ -1439,7 +1440,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlbtnItem())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControlbtnBill())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(52353, 371, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11856, 201, True))
         parser.AddParsedSubObject(Me.__BuildControlHidden1())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
         parser.AddParsedSubObject(Me.__BuildControlHidden2())
@@ -1455,7 +1456,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControldivrefundList())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <div id=""DivMedLst"" class=""LGShadow"" style=""width: 100%; margin-top: 1px; border: 1px solid #DDD9D9; box-sizing: border-box"">" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlRptrMedlist())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(52724, 596, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12057, 112, True))
         parser.AddParsedSubObject(Me.__BuildControlViewButton())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlbtSave())
@@ -1467,7 +1468,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlDivMedBill())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
         parser.AddParsedSubObject(Me.__BuildControlDivMedItemWise())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(53320, 927, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12169, 169, True))
         parser.AddParsedSubObject(Me.__BuildControltxtRemarks())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <label id=""lblGtot"" style=""color: Black;"">" & vbCrLf & "                            Net Amount:" & vbCrLf & "                        </label>" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControltxtgtot())
@@ -1533,7 +1534,7 @@ Public Class ns_nsmedrefundreq_aspx
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        "))
         parser.AddParsedSubObject(Me.__BuildControlScriptManager1())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(54247, 587, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12338, 329, True))
         parser.AddParsedSubObject(Me.__BuildControlUpdatePanel1())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "        </div>" & vbCrLf & "    "))
         Return ctrl
