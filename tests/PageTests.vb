@@ -14,6 +14,14 @@ Public Class PageTests
         Return page.PostBack("btSave", "txtgtot", (strips.Sum() * 10).ToString("0.00"))
     End Function
 
+    ''' <summary>Opens the page for the ward's admission with a saved request for 1 strip of MedA and 2 of MedB on BillA.</summary>
+    Private Shared Function OpenWithSavedRequest(ByVal w As Ward) As Browser
+        Dim page As Browser = w.Open()
+        page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA))
+        Save(page, 1, 2)
+        Return page
+    End Function
+
     Private Shared Function Values(ByVal page As Browser, ByVal field As String) As String()
         Return page.Lines(field).Select(Function(name) page.Fields(name)).ToArray()
     End Function
@@ -81,9 +89,7 @@ Public Class PageTests
     <Fact>
     Public Sub ViewPrevious_ListsTheRequestsWithTheirUserAndWhatThePharmacyTookBack_AndBackReturns()
         Dim w As New Ward()
-        Dim page As Browser = w.Open()
-        page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA))
-        Save(page, 1, 2)
+        Dim page As Browser = OpenWithSavedRequest(w)
         Ward.Sql("UPDATE MEDREFUNDREQDTL SET BDN_RETQTY = 2 WHERE IT_CODE = @p0", w.MedB)
         Dim html As String = page.PostBack("ViewButton")
         Assert.Contains("Request to Pharmacy:&nbsp;&nbsp; Pharmacy A " & w.Id, html)
@@ -97,9 +103,7 @@ Public Class PageTests
     <Fact>
     Public Sub Cancel_TakesTheLineOutOfTheList_ButNotALineThePharmacyTookBack()
         Dim w As New Ward()
-        Dim page As Browser = w.Open()
-        page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA))
-        Save(page, 1, 2)
+        Dim page As Browser = OpenWithSavedRequest(w)
         Ward.Sql("UPDATE MEDREFUNDREQDTL SET BDN_RETQTY = 2 WHERE IT_CODE = @p0", w.MedB)
         Dim html As String = page.PostBack("ViewButton")
         Dim line = Function(item As String, billNo As Long) New Dictionary(Of String, String) From {
@@ -143,9 +147,7 @@ Public Class PageTests
     <Fact>
     Public Sub OpenQuantity_FallsWithASavedRequestAndComesBackWithACancel()
         Dim w As New Ward()
-        Dim page As Browser = w.Open()
-        page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA))
-        Save(page, 1, 2)
+        Dim page As Browser = OpenWithSavedRequest(w)
         page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA))
         Assert.Equal({"2"}, Values(page, "hdnAqty"))
         Assert.Equal({"1"}, Values(page, "hdnRqty"))
