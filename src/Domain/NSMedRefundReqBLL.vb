@@ -37,7 +37,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Call New GenFunction().ConvertToDate(request("VisitDate"), visitDate, "dd/MM/yyyy")
             Return Query(BillLines & " WHERE (instr(',' || @p3 || ',', ',' || b.BMC_SLNO || ',') > 0 OR (@p3 = '' AND @p4 <> '' AND " & PatientBills & "))" &
                 " AND (@p4 = '' OR d.IT_CODE = @p4) AND (Avaqty > 0 OR Avaloose > 0) ORDER BY b.BMD_DATE, b.BMC_SLNO, d.ITC_SLNO",
-                If(request("IpNo"), ""), If(request("Pt_No"), ""), Day(visitDate), billNos.Replace(" ", ""), itemCode)
+                request("IpNo"), request("Pt_No"), Day(visitDate), billNos.Replace(" ", ""), itemCode)
         End Function
 
         ''' <summary>Saves the request and its lines as one.</summary>
@@ -66,7 +66,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                 " IFNULL(u.USERNAME, m.US_CODE) AS UserName, r.BDN_RETQTY, r.BDN_RETLOS, r.IT_CODE, r.BMC_SLNO, r.ITC_DOCTYPE, r.ITC_SLNO, r.ITC_DOCNO" &
                 " FROM MEDREFUNDREQ m JOIN MEDREFUNDREQDTL r ON r.MRQ_SLNO = m.MRQ_SLNO JOIN BILL b ON b.BMC_SLNO = r.BMC_SLNO LEFT JOIN ITEM it ON it.IT_CODE = r.IT_CODE" &
                 " LEFT JOIN PHARMACY ph ON ph.OU_CODE = m.PH_CODE LEFT JOIN USERS u ON u.US_CODE = m.US_CODE" &
-                " WHERE " & PatientBills & " ORDER BY m.MRD_DATE DESC, m.MRQ_SLNO DESC, r.rowid", If(ipNo, ""), ptNo, Day(visitDate))
+                " WHERE " & PatientBills & " ORDER BY m.MRD_DATE DESC, m.MRQ_SLNO DESC, r.rowid", ipNo, ptNo, Day(visitDate))
         End Function
 
         ''' <summary>Takes a requested line out of its request, which opens its quantity again; a line the pharmacy has taken back stays.</summary>
