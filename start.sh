@@ -1,7 +1,8 @@
 #!/bin/sh
 # Builds the page, creates its database from src/schema.sql where it is missing, loads the stand-in
 # rows of stubs/sample.sql, and serves the site on 127.0.0.1:$PORT (8080 unless set) with nginx in
-# front of fastcgi-mono-server4 (on 127.0.0.1:$FCGI_PORT, 9000 unless set). Run again to restart.
+# front of fastcgi-mono-server4 (on 127.0.0.1:$FCGI_PORT, 9000 unless set), both as the user who runs
+# it, so that nginx reaches its temp folders under .run/ wherever the project is. Run again to restart.
 set -eu
 cd "$(dirname "$0")"
 top=$(pwd)
@@ -16,6 +17,7 @@ sqlite3 src/App_Data/refund.db < stubs/sample.sql
 [ -f "$run/fastcgi.pid" ] && kill "$(cat "$run/fastcgi.pid")" 2>/dev/null || true
 sleep 1
 cat > "$run/nginx.conf" <<CONF
+user $(id -un) $(id -gn);
 worker_processes 1;
 pid $run/nginx.pid;
 error_log $run/nginx.log;
@@ -44,7 +46,7 @@ nohup fastcgi-mono-server4 /applications=/:"$top/src" /socket=tcp:127.0.0.1:"$FC
 echo $! > "$run/fastcgi.pid"
 nginx -c "$run/nginx.conf"
 for i in $(seq 60); do
-  curl -s -o /dev/null "http://127.0.0.1:$PORT/SignIn.aspx" && break
+  curl -sf -o /dev/null "http://127.0.0.1:$PORT/SignIn.aspx" && break
   sleep 1
 done
 echo "Open http://127.0.0.1:$PORT/SignIn.aspx?UserCode=NURSE1&UserName=Mary%20Joseph&OutletCode=NS1&HoCode=HO1&IpNo=IP2026001&Pt_No=PT1001&DoCode=DR1&ReqDefaultUser=Y"
