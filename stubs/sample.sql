@@ -1,10 +1,10 @@
 -- Stand-in rows for what the hospital's other modules would have written (admission, pharmacy
 -- billing, drug chart, user administration): a hospital, a nurse station using its default
--- pharmacy, two pharmacies, an admitted patient with bills and lines, an out-patient's visit, and
+-- pharmacy (NS1) and one with none (NS2), two pharmacies, an admitted patient with bills and lines, an out-patient's visit, and
 -- two users, NURSE1 with the print right and NURSE2 without. Loaded by start.sh; loading again adds nothing.
 INSERT OR IGNORE INTO HOSPITAL VALUES ('HO1', 2, 2);
 INSERT OR IGNORE INTO PHARMACY VALUES ('PH1', 'OUPH1', 'Main Pharmacy'), ('PH2', 'OUPH2', 'Ward Pharmacy');
-INSERT OR IGNORE INTO NURSESTATION VALUES ('NS1', 'Ward 3 Nurse Station', 'OUPH1', 1, 0);
+INSERT OR IGNORE INTO NURSESTATION VALUES ('NS1', 'Ward 3 Nurse Station', 'OUPH1', 1, 0), ('NS2', 'Ward 5 Nurse Station', '', 0, 0);
 INSERT OR IGNORE INTO DOCTOR VALUES ('DR1', 'Asha Menon');
 INSERT OR IGNORE INTO PATIENT VALUES ('PT1001', 'Ravi Kumar', 'M', '1980-03-15 00:00:00'), ('PT1002', 'Leela Das', 'F', '1992-07-01 00:00:00');
 INSERT OR IGNORE INTO INPATIENT VALUES ('IP2026001', 'PT1001', 'DR1', '2026-12-10 09:30:00', 'NS1', 'Semi Private', 'Room 304', 'B304A', '304-A', '');

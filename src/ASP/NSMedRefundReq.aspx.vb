@@ -190,7 +190,7 @@ Public Class ns_nsmedrefundreq_aspx
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("DoCode")))
         __w.Write("' + ""&ipno="" + '")
         __w.Write(HttpUtility.JavaScriptStringEncode(Request("IpNo")))
-        Me.WriteUTF8ResourceString(__w, 4058, 5117, True)
+        Me.WriteUTF8ResourceString(__w, 4058, 6086, True)
     End Sub
 
     <DebuggerNonUserCode()>
@@ -588,7 +588,7 @@ Public Class ns_nsmedrefundreq_aspx
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control11(ByVal __ctrl As Control)
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(9175, 999, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10144, 999, True))
     End Sub
 
     <DebuggerNonUserCode()>
@@ -1328,11 +1328,11 @@ Public Class ns_nsmedrefundreq_aspx
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <h1 class=""MedDivHead"" style=""margin: 0px"">Select Items </h1>" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControldivitemlist())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10174, 526, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11143, 526, True))
         parser.AddParsedSubObject(Me.__BuildControlhdncount())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlDataTableClick())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10700, 80, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11669, 80, True))
         Return ctrl
     End Function
 
@@ -1380,7 +1380,7 @@ Public Class ns_nsmedrefundreq_aspx
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control10(ByVal __ctrl As Control)
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10780, 45, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11749, 45, True))
         parser.AddParsedSubObject(Me.__BuildControlhdnIpNo())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnPtNo())
@@ -1390,19 +1390,19 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlhdnBtnvalues())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnAvailable())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10825, 298, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11794, 298, True))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_pId())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Patient Name" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_PatientName())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "                                <td>Doctor" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldiv_Doctor())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11123, 228, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12092, 228, True))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_IpNo())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Admission Date" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_AdmitDate())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & "                                <td>Nursing Station" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControldivLbl_NursingStation())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11351, 225, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12320, 225, True))
         parser.AddParsedSubObject(Me.__BuildControldiv_RoomType())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & vbCrLf & "                                <td>Room" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControlDiv_Room())
@@ -1420,7 +1420,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlhdnActionState())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlhdnSchMedRef())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11576, 280, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12545, 280, True))
         parser.AddParsedSubObject(Me.__BuildControltxt_Date())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>Request to Pharmacy" & vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControltxtPharm())
@@ -1440,7 +1440,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlbtnItem())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
         parser.AddParsedSubObject(Me.__BuildControlbtnBill())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11856, 201, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12825, 201, True))
         parser.AddParsedSubObject(Me.__BuildControlHidden1())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
         parser.AddParsedSubObject(Me.__BuildControlHidden2())
@@ -1456,7 +1456,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControldivrefundList())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <div id=""DivMedLst"" class=""LGShadow"" style=""width: 100%; margin-top: 1px; border: 1px solid #DDD9D9; box-sizing: border-box"">" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlRptrMedlist())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12057, 112, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(13026, 112, True))
         parser.AddParsedSubObject(Me.__BuildControlViewButton())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControlbtSave())
@@ -1468,7 +1468,7 @@ Public Class ns_nsmedrefundreq_aspx
         parser.AddParsedSubObject(Me.__BuildControlDivMedBill())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
         parser.AddParsedSubObject(Me.__BuildControlDivMedItemWise())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12169, 169, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(13138, 169, True))
         parser.AddParsedSubObject(Me.__BuildControltxtRemarks())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        <label id=""lblGtot"" style=""color: Black;"">" & vbCrLf & "                            Net Amount:" & vbCrLf & "                        </label>" & vbCrLf & "                        "))
         parser.AddParsedSubObject(Me.__BuildControltxtgtot())
@@ -1534,7 +1534,7 @@ Public Class ns_nsmedrefundreq_aspx
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        "))
         parser.AddParsedSubObject(Me.__BuildControlScriptManager1())
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(12338, 329, True))
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(13307, 329, True))
         parser.AddParsedSubObject(Me.__BuildControlUpdatePanel1())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "        </div>" & vbCrLf & "    "))
         Return ctrl
