@@ -157,7 +157,7 @@ Public Class ns_nsmedrefundreq_aspx
         parameterContainer.Controls(7).RenderControl(__w)
         ' Resource chunks are (offset, length) pairs into one shared resource. The ranges used in
         ' this class sit back to back: 0+375=375, 375+2676=3051, 3051+633=3684, and on up to
-        ' 12338+329. Changing one length means checking every offset after it.
+        ' 13307+329. Changing one length means checking every offset after it.
         Me.WriteUTF8ResourceString(__w, 0, 375, True)
         ' Written with InvariantCulture, so the page always gets dd/MM/yyyy, e.g.
         ' "07/04/2025"-style day-first text, whatever the server culture.
