@@ -23,17 +23,17 @@ Partial Class NS_NSMedRefundReq
             divLbl_AdmitDate.InnerText = objGen.GetDateString(_IpDetails.Rows(0)("AdmitDate"), "dd/MM/yyyy hh:mm:ss tt")
             Dim strPatientInfo As String = "<span>"
             strPatientInfo &= _IpDetails.Rows(0)("Gender") + "/"
-            If Not IsDBNull(_IpDetails.Rows(0)("YearAge")) And _IpDetails.Rows(0)("YearAge") > 0 Then
+            If Not IsDBNull(_IpDetails.Rows(0)("YearAge")) AndAlso _IpDetails.Rows(0)("YearAge") > 0 Then
                 strPatientInfo += _IpDetails.Rows(0)("YearAge").ToString & "Y "
             End If
-            If Not IsDBNull(_IpDetails.Rows(0)("MonthAge")) And _IpDetails.Rows(0)("MonthAge") > 0 Then
+            If Not IsDBNull(_IpDetails.Rows(0)("MonthAge")) AndAlso _IpDetails.Rows(0)("MonthAge") > 0 Then
                 strPatientInfo += _IpDetails.Rows(0)("MonthAge").ToString & "M "
             End If
-            If Not IsDBNull(_IpDetails.Rows(0)("DayAge")) And _IpDetails.Rows(0)("DayAge") > 0 Then
+            If Not IsDBNull(_IpDetails.Rows(0)("DayAge")) AndAlso _IpDetails.Rows(0)("DayAge") > 0 Then
                 strPatientInfo += _IpDetails.Rows(0)("DayAge").ToString & "D"
             End If
             strPatientInfo += "</span>"
-            divLbl_PatientName.InnerHtml = _IpDetails.Rows(0)("PatientName") & ",    " & strPatientInfo
+            divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(_IpDetails.Rows(0)("PatientName")) & ",    " & strPatientInfo
             If Not IsDBNull(_IpDetails.Rows(0)("NursingStation")) Then
                 divLbl_NursingStation.InnerText = _IpDetails.Rows(0)("NursingStation")
             End If

@@ -29,8 +29,9 @@ Public Class PageTests
     <Fact>
     Public Sub Open_ShowsThePatientTodayAndTheDefaultPharmacy()
         Dim w As New Ward()
+        Ward.Sql("UPDATE PATIENT SET PATIENTNAME = 'Baby <Twin 1> ' || PT_NO WHERE PT_NO = @p0", w.Pt)
         Dim page As Browser = w.Open()
-        Assert.Contains("Patient " & w.Pt & ",    <span>F/30Y 2M", page.Html)
+        Assert.Contains("Baby &lt;Twin 1&gt; " & w.Pt & ",    <span>F/30Y 2M", page.Html)
         Assert.Contains(">" & w.Ip & "</div>", page.Html)
         Assert.Equal("Pharmacy A " & w.Id, page.Fields("txtPharm"))
         Assert.Equal(w.PhA, page.Fields("hdnPhOuCode"))
