@@ -78,12 +78,13 @@ Public Class PageTests
         Dim w As New Ward()
         Dim page As Browser = w.Open()
         page.PostBack("btnMedDtl", "hdnBillNo", CStr(w.BillA), "hdnpattype", "I")
+        page.Fields("txtRemarks") = "Patient's own stock"
         Dim html As String = Save(page, 2, 0)
         Assert.Contains("ShowError('Info','Data Saved')", html)
         Assert.Empty(page.Lines("txtqty"))
-        Dim saved As String = "SELECT m.PH_CODE || '|' || m.US_CODE || '|' || m.REQBY || '|' || m.PATTYPE || '|' || m.NETAMT || '|' || r.IT_CODE || '|' || r.MRN_QTY || '|' || r.MRN_AMOUNT" &
+        Dim saved As String = "SELECT m.PH_CODE || '|' || m.US_CODE || '|' || m.REQBY || '|' || m.PATTYPE || '|' || m.NETAMT || '|' || r.IT_CODE || '|' || r.MRN_QTY || '|' || r.MRN_AMOUNT || '|' || m.REMARKS" &
             " FROM MEDREFUNDREQ m JOIN MEDREFUNDREQDTL r ON r.MRQ_SLNO = m.MRQ_SLNO WHERE m.IPNO = @p0"
-        Assert.Equal(w.PhA & "|" & w.User & "|Nurse " & w.User & "|I|20|" & w.MedA & "|2|20", Ward.Sql(saved, w.Ip))
+        Assert.Equal(w.PhA & "|" & w.User & "|Nurse " & w.User & "|I|20|" & w.MedA & "|2|20|Patient's own stock", Ward.Sql(saved, w.Ip))
         Assert.Equal(1L, Ward.Sql("SELECT COUNT(*) FROM (" & saved & ")", w.Ip))
     End Sub
 

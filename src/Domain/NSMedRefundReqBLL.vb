@@ -40,12 +40,12 @@ Namespace Cylaza.Mediware.CAS.Domain
                 request("IpNo"), request("Pt_No"), Day(visitDate), billNos.Replace(" ", ""), itemCode)
         End Function
 
-        ''' <summary>Saves the request and its lines as one.</summary>
+        ''' <summary>Saves the request and its lines as one. The page hands the remarks with their quotes doubled for SQL text; they are stored as typed.</summary>
         Public Function SaveMedRefundReq(ByVal req As NSMedRefundReqMastDto, ByVal hoCode As String) As Boolean
             Using con As SqliteConnection = Open(), tran As SqliteTransaction = con.BeginTransaction()
                 Using cmd As SqliteCommand = Command(con, "INSERT INTO MEDREFUNDREQ (MRD_DATE, HO_CODE, IPNO, PT_NO, DO_CODE, US_CODE, OU_CODE, PH_CODE, REQBY, NETAMT, PATTYPE, BD_CODE, REMARKS)" &
                     " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12); SELECT last_insert_rowid();",
-                    {DateTime.Now, hoCode, req.IPNO, req.PT_NO, req.DO_CODE, req.US_CODE, req.OU_CODE, req.PH_CODE, req.ReqBy, req.NETAMT, req.Pattype, req.BD_CODE, req.Remarks})
+                    {DateTime.Now, hoCode, req.IPNO, req.PT_NO, req.DO_CODE, req.US_CODE, req.OU_CODE, req.PH_CODE, req.ReqBy, req.NETAMT, req.Pattype, req.BD_CODE, req.Remarks.Replace("''", "'")})
                     Dim slno As Object = cmd.ExecuteScalar()
                     For Each line As NSMedRefundReqDto In req.NsMedReqList
                         Command(con, "INSERT INTO MEDREFUNDREQDTL (MRQ_SLNO, BMC_SLNO, ITC_SLNO, IT_CODE, ITC_DOCNO, ITC_DOCTYPE, ITD_DOCDT, ITC_BATCHNO, ITD_EXPDATE, ITN_MRP, ITC_MRPTYPE," &
