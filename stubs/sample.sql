@@ -1,7 +1,8 @@
 -- Stand-in rows for what the hospital's other modules would have written (admission, pharmacy
 -- billing, drug chart, user administration): a hospital, a nurse station using its default
--- pharmacy (NS1) and one with none (NS2), two pharmacies, an admitted patient with bills and lines, an out-patient's visit, and
--- two users, NURSE1 with the print right and NURSE2 without. Loaded by start.sh; loading again adds nothing.
+-- pharmacy (NS1) and one with none (NS2), two pharmacies, an admitted patient with bills and lines,
+-- an out-patient's visit, and two users, NURSE1 with the print right and NURSE2 without. Loaded by
+-- start.sh; loading again adds nothing.
 INSERT OR IGNORE INTO HOSPITAL VALUES ('HO1', 2, 2);
 INSERT OR IGNORE INTO PHARMACY VALUES ('PH1', 'OUPH1', 'Main Pharmacy'), ('PH2', 'OUPH2', 'Ward Pharmacy');
 INSERT OR IGNORE INTO NURSESTATION VALUES ('NS1', 'Ward 3 Nurse Station', 'OUPH1', 1, 0), ('NS2', 'Ward 5 Nurse Station', '', 0, 0);
